@@ -19,10 +19,11 @@ Namespace PACNET
             Return Nothing
         End Function
 
-        Public Shared Function RegKeyExist(ByVal path As String) As Boolean
+        ' True when open gives a key for the path's key below its hive; False where the registry refuses.
+        Private Shared Function HasKey(ByVal path As String, ByVal open As Func(Of RegistryKey, String, RegistryKey)) As Boolean
             Dim subKey As String = Nothing
             Try
-                Using key As RegistryKey = Hive(path, subKey).OpenSubKey(subKey)
+                Using key As RegistryKey = open(Hive(path, subKey), subKey)
                     Return key IsNot Nothing
                 End Using
             Catch ex As Exception
@@ -30,15 +31,12 @@ Namespace PACNET
             End Try
         End Function
 
+        Public Shared Function RegKeyExist(ByVal path As String) As Boolean
+            Return HasKey(path, Function(root, subKey) root.OpenSubKey(subKey))
+        End Function
+
         Public Shared Function RegCreateKey(ByVal path As String) As Boolean
-            Dim subKey As String = Nothing
-            Try
-                Using key As RegistryKey = Hive(path, subKey).CreateSubKey(subKey)
-                    Return key IsNot Nothing
-                End Using
-            Catch ex As Exception
-                Return False
-            End Try
+            Return HasKey(path, Function(root, subKey) root.CreateSubKey(subKey))
         End Function
 
         ' The last part of the path is the value's name.

@@ -78,6 +78,8 @@ Public Class Form1
         iDOChs = Convert.ToInt32(txtDOChannels.Text)
         ' Parsed as hex: "FF" gives 255, channels 0 to 7.
         uDOValue = Convert.ToUInt32(txtDOValue.Text, 16)
+        ' A second press first stops the running timer and closes its port.
+        If _bDOEnable Then btntimeKillEvent_Click(sender, e)
         hPort = UART.Open("")
         timeBeginPeriod(1UI)
         f = fuEvent.TIME_PERIODIC
@@ -87,6 +89,7 @@ Public Class Form1
         ' Fires every 1000 ms with 1 ms resolution until timeKillEvent. The callback runs on the
         ' timer thread, not the UI thread.
         uiTimerID = timeSetEvent(1000UI, 1UI, _timeproc, System.UIntPtr.Zero, CUInt(f))
+        _bDOEnable = True
     End Sub
 
     Private Sub btntimeKillEvent_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btntimeKillEvent.Click
@@ -95,6 +98,7 @@ Public Class Form1
         timeKillEvent(uiTimerID)
         timeEndPeriod(1UI)
         UART.Close(hPort)
+        _bDOEnable = False
     End Sub
 
     Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load

@@ -62,12 +62,17 @@ Public Class Form1Tests
         Assert.Equal("WriteDO slot=2 channels=8 value=0xFF", lines(1))
     End Sub
 
-    <Fact>
-    Public Sub StopEndsTheWrites()
+    ' A second press of Start stops the first timer, so Stop ends every write.
+    <Theory>
+    <InlineData(1)>
+    <InlineData(2)>
+    Public Sub StopEndsTheWrites(ByVal starts As Integer)
         Dim out As New StringWriter()
         Console.SetOut(out)
         Using form As Form1 = Shown()
-            Click(form, "btntimeSetEvent")
+            For i As Integer = 1 To starts
+                Click(form, "btntimeSetEvent")
+            Next
             Thread.Sleep(1500)
             Click(form, "btntimeKillEvent")
             Dim count As Integer = Written(out).Length

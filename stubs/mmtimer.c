@@ -66,10 +66,12 @@ uint32_t timeSetEvent(uint32_t delay, uint32_t resolution, TimerProc proc, uintp
     pthread_condattr_init(&attr);
     pthread_condattr_setclock(&attr, CLOCK_MONOTONIC);
     pthread_cond_init(&t->wake, &attr);
+    pthread_condattr_destroy(&attr);
     pthread_mutex_lock(&lock);
     t->id = ++lastId ? lastId : ++lastId;
     if (pthread_create(&t->thread, NULL, run, t)) {
         pthread_mutex_unlock(&lock);
+        pthread_cond_destroy(&t->wake);
         free(t);
         return 0;
     }

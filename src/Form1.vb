@@ -73,7 +73,6 @@ Public Class Form1
     End Sub
 
     Private Sub btntimeSetEvent_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btntimeSetEvent.Click
-        Dim f As fuEvent
         iSlot = Convert.ToInt32(cmbDOSlot.SelectedItem.ToString())
         iDOChs = Convert.ToInt32(txtDOChannels.Text)
         ' Parsed as hex: "FF" gives 255, channels 0 to 7.
@@ -82,13 +81,12 @@ Public Class Form1
         If _bDOEnable Then btntimeKillEvent_Click(sender, e)
         hPort = UART.Open("")
         timeBeginPeriod(1UI)
-        f = fuEvent.TIME_PERIODIC
         ' Kept in a field so the delegate stays reachable while the native timer can call it; a
         ' local could be collected while the timer still fires.
         _timeproc = New TimerCallback(AddressOf TimeProc_)
         ' Fires every 1000 ms with 1 ms resolution until timeKillEvent. The callback runs on the
         ' timer thread, not the UI thread.
-        uiTimerID = timeSetEvent(1000UI, 1UI, _timeproc, System.UIntPtr.Zero, CUInt(f))
+        uiTimerID = timeSetEvent(1000UI, 1UI, _timeproc, System.UIntPtr.Zero, fuEvent.TIME_PERIODIC)
         _bDOEnable = True
     End Sub
 

@@ -43,7 +43,7 @@ Public Class Form1
         InitializeComponent()
     End Sub
 
-    Private Sub TimeProc_(ByVal uTimerID As System.UInt32, ByVal uMsg As System.UInt32, ByVal dwUser As System.UIntPtr, ByVal dw1 As System.UIntPtr, ByVal dw2 As System.UIntPtr)
+    Private Sub TimeProc(ByVal uTimerID As System.UInt32, ByVal uMsg As System.UInt32, ByVal dwUser As System.UIntPtr, ByVal dw1 As System.UIntPtr, ByVal dw2 As System.UIntPtr)
         ' Each tick flips the output, so one high-low cycle takes two ticks, 2 seconds. bled
         ' starts False, so the first tick writes 0.
         If bled = True Then
@@ -55,7 +55,7 @@ Public Class Form1
         End If
     End Sub
 
-    Private Sub btnPriority_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPriority.Click
+    Private Sub btnPriority_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPriority.Click
         Dim bRet As Boolean
         If PAC_Reg.RegKeyExist("HKEY_LOCAL_MACHINE\System\MMTIMER\") = False Then
             bRet = PAC_Reg.RegCreateKey("HKEY_LOCAL_MACHINE\System\MMTIMER\")
@@ -83,7 +83,7 @@ Public Class Form1
         timeBeginPeriod(1UI)
         ' Kept in a field so the delegate stays reachable while the native timer can call it; a
         ' local could be collected while the timer still fires.
-        _timeproc = New TimerCallback(AddressOf TimeProc_)
+        _timeproc = New TimerCallback(AddressOf TimeProc)
         ' Fires every 1000 ms with 1 ms resolution until timeKillEvent. The callback runs on the
         ' timer thread, not the UI thread.
         uiTimerID = timeSetEvent(1000UI, 1UI, _timeproc, System.UIntPtr.Zero, fuEvent.TIME_PERIODIC)
